@@ -95,7 +95,7 @@ Public Class Main
                         dr("KOORDINATE_X") = System.DBNull.Value
                         dr("KOORDINATE_Y") = System.DBNull.Value
                     Else
-                        dr("KOORDINATE_X") = Trim(Left(frm.Value, InStr(frm.Value, "-") - 1))
+                        dr("KOORDINATE_X") = Trim(Strings.Left(frm.Value, InStr(frm.Value, "-") - 1))
                         dr("KOORDINATE_Y") = Trim(Mid(frm.Value, InStr(frm.Value, "-") + 1))
                     End If
                 End If
