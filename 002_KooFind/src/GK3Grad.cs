@@ -35,7 +35,7 @@ namespace KooFind
 
                 if (LatLon.E_L_R_Y < 0)
                 {
-                    LatLon.E_L_R_Y = LatLon.E_L_R_Y + 6.283185307279586;
+                    LatLon.E_L_R_Y = LatLon.E_L_R_Y + 6.283185307179586;
                 }
 
                 int nZoneNumber = (int)((LatLon.E_L_R_Y * GeoParameters.RadiansToDegrees[0 /*Grad */] + 1.5) / 3);
