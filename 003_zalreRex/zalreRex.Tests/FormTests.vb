@@ -69,6 +69,7 @@ Public Class FormTests
                            End Sub)
             Assert.Equal(CInt(zalreRex.eReturn.Enter), frm.Run)
         End Using
+        File.Delete(xml)
         Assert.True(sichtbar)
         Assert.Equal("KI", gewaehlt)
         Assert.Equal("BU", frm.Value)
