@@ -19,12 +19,6 @@ Public Class Bediener
         Uhr.Start()
     End Sub
 
-    Public ReadOnly Property Uebrig As Integer
-        Get
-            Return Steps.Count
-        End Get
-    End Property
-
     Private Sub Uhr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Uhr.Tick
         If Busy IsNot Nothing Then Return
         Dim top As Form = Nothing
@@ -94,8 +88,4 @@ Public Class Bediener
             Threading.Thread.Sleep(20)
         Next
     End Sub
-
-    Public Shared Function Knopf(ByVal Button As String) As Action(Of Form)
-        Return Sub(f) Klick(f, Button)
-    End Function
 End Class

@@ -1,10 +1,6 @@
 Imports System.IO
 
 Public Class FormTests
-    Private Shared Function Schritt(ByVal Name As String) As Action(Of Form)
-        Return Bediener.Knopf(Name)
-    End Function
-
     <Fact>
     Public Sub TextStep_TakesTypedTextAndWeiterMovesOn()
         Dim frm As New zalreRex.Form("Test")
