@@ -1,3 +1,5 @@
+// Stand-in for the GPS receiver: with no arguments (as the keypad's "?" starts it), KooFind reads
+// the position "<Breite> <Länge> [Höhe]" from the environment variable KOOFIND_GPS.
 using System;
 using System.Globalization;
 using System.IO;
@@ -6,9 +8,10 @@ namespace KooFind
 {
     /// <summary>
     /// KooFind &lt;Breite&gt; &lt;Länge&gt; [Höhe]: a position in decimal degrees on the Bessel
-    /// ellipsoid, given on the command line in place of a GPS receiver. Prints the GK 3° and
-    /// GK 6° points and the geocentric X/Y/Z, and appends the GK 3° point as
-    /// "Rechtswert,Hochwert" to \GPSpunkte.txt, where the keypad's INS key reads it.
+    /// ellipsoid, given on the command line in place of a GPS receiver. With no arguments it reads
+    /// the same from KOOFIND_GPS. Prints the GK 3° and GK 6° points and the geocentric X/Y/Z,
+    /// and appends the GK 3° point as "Rechtswert,Hochwert" to \GPSpunkte.txt, where the keypad's
+    /// INS key reads it.
     /// </summary>
     public static class Program
     {
@@ -16,6 +19,8 @@ namespace KooFind
         {
             CultureInfo inv = CultureInfo.InvariantCulture;
             double breite = 0, laenge = 0, hoehe = 0;
+            if (args.Length == 0)
+                args = (Environment.GetEnvironmentVariable("KOOFIND_GPS") ?? "").Split(new[] { ' ', '\t' }, StringSplitOptions.RemoveEmptyEntries);
             if (args.Length < 2 || args.Length > 3
                 || !double.TryParse(args[0], NumberStyles.Float, inv, out breite)
                 || !double.TryParse(args[1], NumberStyles.Float, inv, out laenge)
