@@ -110,6 +110,24 @@ Public Class MainTests
     End Sub
 
     <Fact>
+    Public Sub PolterErfassen_WithoutAFirmaFileAnOptionalFirmaStaysEmptyUpToTheSummary()
+        Dim ds As DataSet = Lege()
+        ds.Tables("OUT").Columns("FIRMA").AllowDBNull = True
+        ds.WriteXml(Path.Combine(Dir, "Poltererfassung.xml"), XmlWriteMode.WriteSchema)
+        File.Delete(Path.Combine(Dir, "FIRMA.xml"))
+        Dim m As Poltererfassung.Main = Oeffne()
+        Dim g As New List(Of String), summary As New List(Of String)
+        Using New Bediener(Feld(g, Nothing), Feld(g, Nothing), Feld(g, Nothing), Feld(g, Nothing),
+                           Feld(g, "12"), Feld(g, "3"), Feld(g, Nothing), Liste(summary, "btnWeiter"))
+            Bediener.Klick(m, "btnNew")
+        End Using
+        Assert.Equal("", g(0))
+        Assert.Equal("Firma:", summary(0))
+        Assert.True(IsDBNull(Gespeichert().Rows(0)("FIRMA")))
+        m.Close()
+    End Sub
+
+    <Fact>
     Public Sub Summary_MarksAnEmptyRequiredFieldAndRefusesWeiterAndTeile()
         ' A required coordinate typed without "-" is cleared, and reaches the summary empty.
         Dim ds As DataSet = Lege()

@@ -35,12 +35,14 @@ Public Class Main
             bolNew = True
             dr = myDataSet.Tables("OUT").NewRow
             ' Only the first row of an empty table takes FIRMA from FIRMA.xml, and only when that
-            ' file holds exactly one row. General default values are applied too; DEFAULTVALUE
-            ' rows that have a FIRMA are skipped.
+            ' file exists and holds exactly one row. General default values are applied too;
+            ' DEFAULTVALUE rows that have a FIRMA are skipped.
             If myDataSet.Tables("OUT").Rows.Count = 0 Then
-                ExplorerDS.ReadXml(XML_Path & "FIRMA.xml", XmlReadMode.ReadSchema)
-                If ExplorerDS.Tables(0).Rows.Count = 1 Then
-                    dr("FIRMA") = ExplorerDS.Tables(0).Rows(0)(0).ToString
+                If File.Exists(XML_Path & "FIRMA.xml") Then
+                    ExplorerDS.ReadXml(XML_Path & "FIRMA.xml", XmlReadMode.ReadSchema)
+                    If ExplorerDS.Tables(0).Rows.Count = 1 Then
+                        dr("FIRMA") = ExplorerDS.Tables(0).Rows(0)(0).ToString
+                    End If
                 End If
                 If myDataSet.Tables.Contains("DEFAULTVALUE") Then
                     With myDataSet.Tables("DEFAULTVALUE")
@@ -88,7 +90,7 @@ Public Class Main
                 ' Cleared so the previous field's help list does not carry over.
                 frm.HelpXML = ""
                 c = frm.Run
-                If c = zalreRex.eReturn.Enter Then
+                If c = zalreRex.eReturn.Enter Or c = zalreRex.eReturn.Tab Then
                     ' The input is split at the first "-" into X and Y. Without a "-", both
                     ' coordinates are cleared.
                     If InStr(frm.Value, "-") = 0 Then
@@ -690,7 +692,7 @@ Berechnung:
                     Value = "???"
                     strErr &= IIf(strErr = "", "", vbNewLine) & .Caption & ":" & Value
                 End If
-                drResult("FIELD") = .Caption & ":" & Value & GetLangValue(dr(0), .ColumnName, Value)
+                drResult("FIELD") = .Caption & ":" & Value & GetLangValue(dr(0).ToString, .ColumnName, Value)
                 dtResult.Rows.Add(drResult)
             End With
         Next
