@@ -236,133 +236,134 @@ redoNum:
         End If
     End Function
     Private Function GetList() As Integer
-        Dim frm As New FormList
-        Dim ch As System.Windows.Forms.ColumnHeader
-        Cursor.Current = Cursors.WaitCursor
-        Cursor.Show()
+        Using frm As New FormList
+            Dim ch As System.Windows.Forms.ColumnHeader
+            Cursor.Current = Cursors.WaitCursor
+            Cursor.Show()
 
-        frm.Text = _CaptionForm
-        frm.lblList.Text = _CaptionLabl
-        frm.btnZuruck.Text = _CaptionBack
-        frm.btnWeiter.Text = _CaptionForw
-        frm.btnTeil.Visible = (_ValueFormat = "LISTTEILE")
+            frm.Text = _CaptionForm
+            frm.lblList.Text = _CaptionLabl
+            frm.btnZuruck.Text = _CaptionBack
+            frm.btnWeiter.Text = _CaptionForw
+            frm.btnTeil.Visible = (_ValueFormat = "LISTTEILE")
 
-        frm.ListView1.Columns.Clear()
-        frm.ListView1.Items.Clear()
+            frm.ListView1.Columns.Clear()
+            frm.ListView1.Items.Clear()
 
-        ' An XML path replaces HelpTable with the first table in the file.
-        If Not _HelpXML = "" Then
-            Dim ds As New DataSet
-            ds.ReadXml(_HelpXML, XmlReadMode.ReadSchema)
-            _HelpTable = ds.Tables(0)
-        End If
+            ' An XML path replaces HelpTable with the first table in the file.
+            If Not _HelpXML = "" Then
+                Dim ds As New DataSet
+                ds.ReadXml(_HelpXML, XmlReadMode.ReadSchema)
+                _HelpTable = ds.Tables(0)
+            End If
 
-        For i As Integer = 0 To _HelpTable.Columns.Count - 1
-            ch = New System.Windows.Forms.ColumnHeader
-            ch.Text = _HelpTable.Columns(i).Caption
-            frm.ListView1.Columns.Add(ch)
-        Next i
-        Dim item As ListViewItem = New ListViewItem()
-        Dim item2 As ListViewItem.ListViewSubItem
-        Dim iSelet As Integer = 0
-        For Inx As Integer = 0 To _HelpTable.Rows.Count - 1
-            Dim r As DataRow = _HelpTable.Rows(Inx)
             For i As Integer = 0 To _HelpTable.Columns.Count - 1
-                If i = 0 Then
-                    item = New ListViewItem
-                    item.Text = r.Item(i).ToString
-                    ' LIST compares Value as a row index, e.g. "2" picks the third row; other
-                    ' formats match the row text ignoring case; LISTTEILE preselects nothing.
-                    ' Without a match row 0 is used, and with several matches the last wins.
-                    Select Case _ValueFormat
-                        Case "LISTTEILE"
-                        Case "LIST"
-                            If IsNumeric(_Value) Then
-                                If CDbl(_Value) = Inx Then iSelet = Inx
-                            End If
-                        Case Else
-                            If UCase(_Value) = UCase(item.Text) Then iSelet = Inx
-                    End Select
-                    ' Add returns the item the later columns attach to as subitems.
-                    item = frm.ListView1.Items.Add(item)
-                Else
-                    item2 = New ListViewItem.ListViewSubItem
-                    item2.Text = r.Item(i).ToString
-                    item.SubItems.Add(item2)
-                End If
+                ch = New System.Windows.Forms.ColumnHeader
+                ch.Text = _HelpTable.Columns(i).Caption
+                frm.ListView1.Columns.Add(ch)
             Next i
-            r = Nothing
-        Next Inx
+            Dim item As ListViewItem = New ListViewItem()
+            Dim item2 As ListViewItem.ListViewSubItem
+            Dim iSelet As Integer = 0
+            For Inx As Integer = 0 To _HelpTable.Rows.Count - 1
+                Dim r As DataRow = _HelpTable.Rows(Inx)
+                For i As Integer = 0 To _HelpTable.Columns.Count - 1
+                    If i = 0 Then
+                        item = New ListViewItem
+                        item.Text = r.Item(i).ToString
+                        ' LIST compares Value as a row index, e.g. "2" picks the third row; other
+                        ' formats match the row text ignoring case; LISTTEILE preselects nothing.
+                        ' Without a match row 0 is used, and with several matches the last wins.
+                        Select Case _ValueFormat
+                            Case "LISTTEILE"
+                            Case "LIST"
+                                If IsNumeric(_Value) Then
+                                    If CDbl(_Value) = Inx Then iSelet = Inx
+                                End If
+                            Case Else
+                                If UCase(_Value) = UCase(item.Text) Then iSelet = Inx
+                        End Select
+                        ' Add returns the item the later columns attach to as subitems.
+                        item = frm.ListView1.Items.Add(item)
+                    Else
+                        item2 = New ListViewItem.ListViewSubItem
+                        item2.Text = r.Item(i).ToString
+                        item.SubItems.Add(item2)
+                    End If
+                Next i
+                r = Nothing
+            Next Inx
 
-        Select Case _ValueFormat
-            Case "LISTTEILE"
-            Case Else
-                If Not (frm.ListView1.Items.Count = 0) Then
-                    frm.ListView1.Items(iSelet).Selected = True
-                    ' Scrolls to the row after the selection when one exists: with 10 rows,
-                    ' selection 3 scrolls to 4 and selection 9 to 9.
-                    frm.ListView1.EnsureVisible(iSelet + IIf(frm.ListView1.Items.Count > iSelet + 1, 1, 0))
-                End If
+            Select Case _ValueFormat
+                Case "LISTTEILE"
+                Case Else
+                    If Not (frm.ListView1.Items.Count = 0) Then
+                        frm.ListView1.Items(iSelet).Selected = True
+                        ' Scrolls to the row after the selection when one exists: with 10 rows,
+                        ' selection 3 scrolls to 4 and selection 9 to 9.
+                        frm.ListView1.EnsureVisible(iSelet + IIf(frm.ListView1.Items.Count > iSelet + 1, 1, 0))
+                    End If
 
-        End Select
+            End Select
 
-        ' The wait cursor covers only the filling and is reset before the list is shown.
-        Cursor.Current = Cursors.Default
-        Cursor.Show()
-        Select Case frm.ShowDialog()
-            ' Yes and OK return without reading the selection.
-            Case Windows.Forms.DialogResult.Yes
-                Return -2
-            Case Windows.Forms.DialogResult.OK 'OK
-                Return 0
-            Case Windows.Forms.DialogResult.No
-                ' LISTTEILE returns at once and leaves Value untouched; otherwise Value becomes
-                ' the first selected row, as its index for LIST or its text, and the result stays
-                ' 0 when nothing is selected.
-                If _ValueFormat = "LISTTEILE" Then
-                    Return 1
-                Else
-                    GetList = 0
-                    Cursor.Current = Cursors.WaitCursor
-                    Cursor.Show()
-                    For Inx As Integer = 0 To frm.ListView1.Items.Count - 1
-                        If frm.ListView1.Items(Inx).Selected Then
-                            If _ValueFormat = "LIST" Then
-                                _Value = CStr(Inx)
-                            Else
-                                _Value = frm.ListView1.Items(Inx).Text
+            ' The wait cursor covers only the filling and is reset before the list is shown.
+            Cursor.Current = Cursors.Default
+            Cursor.Show()
+            Select Case frm.ShowDialog()
+                ' Yes and OK return without reading the selection.
+                Case Windows.Forms.DialogResult.Yes
+                    Return -2
+                Case Windows.Forms.DialogResult.OK 'OK
+                    Return 0
+                Case Windows.Forms.DialogResult.No
+                    ' LISTTEILE returns at once and leaves Value untouched; otherwise Value becomes
+                    ' the first selected row, as its index for LIST or its text, and the result stays
+                    ' 0 when nothing is selected.
+                    If _ValueFormat = "LISTTEILE" Then
+                        Return 1
+                    Else
+                        GetList = 0
+                        Cursor.Current = Cursors.WaitCursor
+                        Cursor.Show()
+                        For Inx As Integer = 0 To frm.ListView1.Items.Count - 1
+                            If frm.ListView1.Items(Inx).Selected Then
+                                If _ValueFormat = "LIST" Then
+                                    _Value = CStr(Inx)
+                                Else
+                                    _Value = frm.ListView1.Items(Inx).Text
+                                End If
+                                GetList = 1
+                                Exit For
                             End If
-                            GetList = 1
-                            Exit For
-                        End If
-                    Next Inx
-                    Cursor.Current = Cursors.Default
-                    Cursor.Show()
-                End If
-            ' Going back also stores the selected row in Value; the result is -1 only when a row
-            ' is selected, otherwise 0.
-            Case Windows.Forms.DialogResult.Cancel
-                If _ValueFormat = "LISTTEILE" Then
-                    Return -1
-                Else
-                    GetList = 0
-                    Cursor.Current = Cursors.WaitCursor
-                    Cursor.Show()
-                    For Inx As Integer = 0 To frm.ListView1.Items.Count - 1
-                        If frm.ListView1.Items(Inx).Selected Then
-                            If _ValueFormat = "LIST" Then
-                                _Value = CStr(Inx)
-                            Else
-                                _Value = frm.ListView1.Items(Inx).Text
+                        Next Inx
+                        Cursor.Current = Cursors.Default
+                        Cursor.Show()
+                    End If
+                ' Going back also stores the selected row in Value; the result is -1 only when a row
+                ' is selected, otherwise 0.
+                Case Windows.Forms.DialogResult.Cancel
+                    If _ValueFormat = "LISTTEILE" Then
+                        Return -1
+                    Else
+                        GetList = 0
+                        Cursor.Current = Cursors.WaitCursor
+                        Cursor.Show()
+                        For Inx As Integer = 0 To frm.ListView1.Items.Count - 1
+                            If frm.ListView1.Items(Inx).Selected Then
+                                If _ValueFormat = "LIST" Then
+                                    _Value = CStr(Inx)
+                                Else
+                                    _Value = frm.ListView1.Items(Inx).Text
+                                End If
+                                GetList = -1
+                                Exit For
                             End If
-                            GetList = -1
-                            Exit For
-                        End If
-                    Next Inx
-                    Cursor.Current = Cursors.Default
-                    Cursor.Show()
-                End If
-        End Select
+                        Next Inx
+                        Cursor.Current = Cursors.Default
+                        Cursor.Show()
+                    End If
+            End Select
+        End Using
     End Function
 #End Region
 End Class

@@ -217,14 +217,14 @@ Public Class FormNum
                             ' The separator is refused if more characters follow the cursor than
                             ' decimals are allowed, e.g. format "0.00", text "123", cursor at 0.
                             If Len(Mid(txtValue.Text, txtValue.SelectionStart + 1)) > intLenDecimals Then strKey = "" 'Cursor too far left
-                            ' A separator typed at the start or right after the minus gets a
-                            ' leading zero. For example, "," before "5" with format "0.0" gives
-                            ' "0,5".
-                            If txtValue.SelectionStart = 0 Then
+                            ' An accepted separator typed at the start or right after the minus
+                            ' gets a leading zero. For example, "," before "5" with format "0.0"
+                            ' gives "0,5".
+                            If strKey <> "" And txtValue.SelectionStart = 0 Then
                                 'Cursor at beginning
                                 txtValue.Text = "0" & txtValue.Text
                                 txtValue.SelectionStart = 1
-                            ElseIf txtValue.SelectionStart = 1 And Strings.Left(txtValue.Text, 1) = "-" Then
+                            ElseIf strKey <> "" And txtValue.SelectionStart = 1 And Strings.Left(txtValue.Text, 1) = "-" Then
                                 'Cursor behind Minus
                                 txtValue.Text = "-0" & Mid(txtValue.Text, 2)
                                 txtValue.SelectionStart = 2
@@ -246,10 +246,11 @@ Public Class FormNum
                             If InStr(txtValue.Text, strDecimalSep) > txtValue.SelectionStart Then
                                 'Cursor left of Komma: Only "-" allowed
                                 If strKey <> "-" Then
-                                    ' The separator's 1-based position is compared with that
-                                    ' limit. With "-00.0" and text "12,3" it is at 3, so no
-                                    ' further whole digit is accepted.
-                                    If InStr(txtValue.Text, strDecimalSep) > (Len(strFormat) - intLenDecimals - IIf(Strings.Left(strFormat, 1) = "-", 2, 1)) Then
+                                    ' The separator's 1-based position, less one for a leading
+                                    ' minus, is compared with that limit. With "-00.0" and text
+                                    ' "12,3" it is at 3, so no further whole digit is accepted,
+                                    ' while "-1,3" still takes one.
+                                    If InStr(txtValue.Text, strDecimalSep) - IIf(Strings.Left(txtValue.Text, 1) = "-", 1, 0) > (Len(strFormat) - intLenDecimals - IIf(Strings.Left(strFormat, 1) = "-", 2, 1)) Then
                                         'Error if already vorkomma full
                                         strKey = ""
                                     End If
@@ -300,6 +301,7 @@ Public Class FormNum
             If Path_Koordinate(MyProcess.StartInfo.FileName) Then
                 MyProcess.Start()
             End If
+            MyProcess.Dispose()
         End If
     End Sub
 
@@ -323,8 +325,8 @@ Public Class FormNum
                 objStreamReader.Close()
                 strValues = Split(strLine, ",")
                 intCurrent = -1
-                ' Empty fields are compacted out, e.g. "a,,b" becomes "a","b". The last line needs
-                ' at least two non-empty fields, since strValues(1) is read.
+                ' Empty fields are compacted out, e.g. "a,,b" becomes "a","b". With fewer than two
+                ' non-empty fields in the last line the value stays as it is.
                 For intI = 0 To strValues.Length - 1
                     If strValues(intI) <> "" Then
                         intCurrent = intCurrent + 1
@@ -333,7 +335,7 @@ Public Class FormNum
                 Next intI
                 ReDim Preserve strValues(intCurrent)
                 ' The second field comes first, joined to the first by "-".
-                txtValue.Text = strValues(1) & "-" & strValues(0)
+                If intCurrent >= 1 Then txtValue.Text = strValues(1) & "-" & strValues(0)
             End If
         End If
         txtValue.Focus()

@@ -116,6 +116,24 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub Keypad_NegativeDecimalTakesAWholeDigitLeftOfTheSeparator()
+        Dim sep As String = Mid(Format(0, "0.0"), 2, 1)
+        Dim frm As New zalreRex.Form("Test")
+        frm.Caption = "Zahl"
+        frm.ValueFormat = "-00.0"
+        frm.Value = "-1" & sep & "3"
+        Using New Bediener(Sub(f)
+                               CType(Bediener.Ctl(f, "txtValue"), TextBox).SelectionStart = 2
+                               Bediener.Klick(f, "Button2")
+                               Bediener.Klick(f, "Button3")
+                               Bediener.Klick(f, "btnWeiter")
+                           End Sub)
+            Assert.Equal(CInt(zalreRex.eReturn.Enter), frm.Run)
+        End Using
+        Assert.Equal("-12" & sep & "3", frm.Value)
+    End Sub
+
+    <Fact>
     Public Sub List_PreselectsTheRowWhoseIndexIsTheValue()
         Dim dt As New DataTable
         dt.Columns.Add("POLTER")

@@ -4,7 +4,8 @@ Public Class KoordinateTests
     ''' <summary>
     ''' "?" in coordinate mode starts KooFind where the keypad looks for it. KooFind takes the position
     ''' from KOOFIND_GPS and appends its GK 3° point to \GPSpunkte.txt, and INS shows it as
-    ''' "Hochwert-Rechtswert". The variable, the file and the folder are put back as they were.
+    ''' "Hochwert-Rechtswert"; with an empty file INS leaves the field as it is. The variable, the file
+    ''' and the folder are put back as they were.
     ''' </summary>
     <Fact>
     Public Sub Koordinate_InsTakesThePointThatKooFindWrote()
@@ -22,9 +23,12 @@ Public Class KoordinateTests
             Dim frm As New zalreRex.Form("Test")
             frm.Caption = "Koordinate X-Y"
             frm.ValueFormat = "KOORDINATE"
-            Dim sichtbar As Boolean
+            Dim sichtbar As Boolean, leer As String = Nothing
             Using New Bediener(Sub(f)
                                    sichtbar = Bediener.Ctl(f, "Button13").Visible And Bediener.Ctl(f, "btnList").Visible
+                                   File.WriteAllText(Punkte, "")
+                                   Bediener.Klick(f, "Button13")
+                                   leer = Bediener.Ctl(f, "txtValue").Text
                                    Bediener.Klick(f, "btnList")
                                    Dim frist As Date = Now.AddSeconds(30)
                                    Do Until (File.Exists(Punkte) AndAlso File.ReadAllText(Punkte).Contains("3536581.380,5429193.196")) Or Now > frist
@@ -36,6 +40,7 @@ Public Class KoordinateTests
                 Assert.Equal(CInt(zalreRex.eReturn.Enter), frm.Run)
             End Using
             Assert.True(sichtbar)
+            Assert.Equal("", leer)
             Assert.Equal("5429193.196-3536581.380", frm.Value)
         Finally
             Environment.SetEnvironmentVariable("KOOFIND_GPS", gps)
