@@ -35,10 +35,10 @@ namespace KooFind
 
                 if (LatLon.E_L_R_Y < 0)
                 {
-                    LatLon.E_L_R_Y = LatLon.E_L_R_Y + 6.283185307179586;
+                    LatLon.E_L_R_Y = LatLon.E_L_R_Y + GeoParameters.Zwei_PI;
                 }
 
-                int nZoneNumber = (int)((LatLon.E_L_R_Y * GeoParameters.RadiansToDegrees[0 /*Grad */] + 1.5) / 3);
+                int nZoneNumber = (int)((LatLon.E_L_R_Y * GeoParameters.von_rad[0 /*Grad */] + 1.5) / 3);
 
                 // Longitudes just west of 0° map to zone 0, which is renumbered to 120 so that its
                 // central meridian is 360°.

@@ -36,10 +36,10 @@ namespace KooFind
 
                 if (LatLon.E_L_R_Y < 0)
                 {
-                    LatLon.E_L_R_Y = LatLon.E_L_R_Y + 6.283185307179586;
+                    LatLon.E_L_R_Y = LatLon.E_L_R_Y + GeoParameters.Zwei_PI;
                 }
 
-                int nZoneNumber = (int)(LatLon.E_L_R_Y * GeoParameters.RadiansToDegrees[0 /*Grad */] / 6 + 1);
+                int nZoneNumber = (int)(LatLon.E_L_R_Y * GeoParameters.von_rad[0 /*Grad */] / 6 + 1);
 
                 // A longitude of exactly 2π after the shift would give zone 61, so it wraps to
                 // zone 1.

@@ -12,11 +12,11 @@ namespace KooFind
         public const double Zwei_PI = PI * 2;
         /// <summary>
         /// Unit tables share one index: 0 = degrees, 1 = gon (63.66… = 200/π), 2 = mils (6400 per
-        /// circle), 3 = radians. nach_rad converts to radians, RadiansToDegrees converts from
+        /// circle), 3 = radians. nach_rad converts to radians, von_rad converts from
         /// radians; each entry is the reciprocal of the other.
         /// </summary>
         public static double[] nach_rad = new double[] { (PI / 180), (1 / 63.66197723675813), PI / 3200, 1 };
-        public static double[] RadiansToDegrees = new double[] { (180 / PI), 63.66197723675813, 3200 / PI, 1 };
+        public static double[] von_rad = new double[] { (180 / PI), 63.66197723675813, 3200 / PI, 1 };
 
         /// <summary>
         /// Rounds halves upward, towards positive infinity: 2.5 gives 3, and -2.5 gives -2.
