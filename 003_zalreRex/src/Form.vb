@@ -101,8 +101,8 @@ Public Class Form
 
 #Region "Methods"
     ''' <summary>
-    ''' Returns 1 for next (No), -1 for back (Cancel) and 0 for OK; list formats pass on GetList's
-    ''' result, which can also be -2.
+    ''' Returns eReturn.Enter for next (No), PageUp for back (Cancel) and Esc for OK; list formats
+    ''' pass on GetList's result, which can also be PageDown.
     ''' </summary>
     Public Function Run() As Integer
         Dim HasHelp As Boolean = False
@@ -149,14 +149,14 @@ Public Class Form
 redoBol:
             Select Case frmBol.ShowDialog()
                 Case Windows.Forms.DialogResult.OK
-                    Run = 0
+                    Run = eReturn.Esc
                 Case Windows.Forms.DialogResult.Cancel
-                    Run = -1
+                    Run = eReturn.PageUp
                 Case Windows.Forms.DialogResult.No
                     ' Value is written only on next; going back leaves the previous value
                     ' unchanged.
                     _Value = IIf(frmBol.RB0.Checked = True, "0", "1")
-                    Run = 1
+                    Run = eReturn.Enter
                 ' Any other result shows the same dialog again.
                 Case Else
                     GoTo redoBol
@@ -176,23 +176,23 @@ redoBol:
 redoStr:
             Select Case frm.ShowDialog()
                 Case Windows.Forms.DialogResult.OK
-                    Run = 0
+                    Run = eReturn.Esc
                 Case Windows.Forms.DialogResult.Cancel
-                    Run = -1
+                    Run = eReturn.PageUp
                 Case Windows.Forms.DialogResult.No
                     _Value = frm.txtValue.Text
                     ' A mandatory step shows the dialog again until something is typed.
                     If _Value = "" And _Require Then GoTo redoStr
-                    Run = 1
+                    Run = eReturn.Enter
                 Case Windows.Forms.DialogResult.Yes
                     ' Stored before GetList so the typed text can preselect the matching row.
                     _Value = frm.txtValue.Text
                     Select Case GetList()
                         ' A picked row counts as next without the Require check; any other list
                         ' result returns to the text dialog.
-                        Case 1
+                        Case eReturn.Enter
                             frm.txtValue.Text = _Value
-                            Run = 1
+                            Run = eReturn.Enter
                         Case Else
                             GoTo redoStr
                     End Select
@@ -213,19 +213,19 @@ redoStr:
 redoNum:
             Select Case frm.ShowDialog()
                 Case Windows.Forms.DialogResult.OK
-                    Run = 0
+                    Run = eReturn.Esc
                 Case Windows.Forms.DialogResult.Cancel
-                    Run = -1
+                    Run = eReturn.PageUp
                 Case Windows.Forms.DialogResult.No
                     _Value = frm.txtValue.Text
                     If _Value = "" And _Require Then GoTo redoNum
-                    Run = 1
+                    Run = eReturn.Enter
                 Case Windows.Forms.DialogResult.Yes
                     _Value = frm.txtValue.Text
                     Select Case GetList()
-                        Case 1
+                        Case eReturn.Enter
                             frm.txtValue.Text = _Value
-                            Run = 1
+                            Run = eReturn.Enter
                         Case Else
                             GoTo redoNum
                     End Select
@@ -264,7 +264,7 @@ redoNum:
             Next i
             Dim item As ListViewItem = New ListViewItem()
             Dim item2 As ListViewItem.ListViewSubItem
-            Dim iSelet As Integer = 0
+            Dim iSelect As Integer = 0
             For Inx As Integer = 0 To _HelpTable.Rows.Count - 1
                 Dim r As DataRow = _HelpTable.Rows(Inx)
                 For i As Integer = 0 To _HelpTable.Columns.Count - 1
@@ -278,10 +278,10 @@ redoNum:
                             Case "LISTTEILE"
                             Case "LIST"
                                 If IsNumeric(_Value) Then
-                                    If CDbl(_Value) = Inx Then iSelet = Inx
+                                    If CDbl(_Value) = Inx Then iSelect = Inx
                                 End If
                             Case Else
-                                If UCase(_Value) = UCase(item.Text) Then iSelet = Inx
+                                If UCase(_Value) = UCase(item.Text) Then iSelect = Inx
                         End Select
                         ' Add returns the item the later columns attach to as subitems.
                         item = frm.ListView1.Items.Add(item)
@@ -291,17 +291,16 @@ redoNum:
                         item.SubItems.Add(item2)
                     End If
                 Next i
-                r = Nothing
             Next Inx
 
             Select Case _ValueFormat
                 Case "LISTTEILE"
                 Case Else
                     If Not (frm.ListView1.Items.Count = 0) Then
-                        frm.ListView1.Items(iSelet).Selected = True
+                        frm.ListView1.Items(iSelect).Selected = True
                         ' Scrolls to the row after the selection when one exists: with 10 rows,
                         ' selection 3 scrolls to 4 and selection 9 to 9.
-                        frm.ListView1.EnsureVisible(iSelet + IIf(frm.ListView1.Items.Count > iSelet + 1, 1, 0))
+                        frm.ListView1.EnsureVisible(iSelect + IIf(frm.ListView1.Items.Count > iSelect + 1, 1, 0))
                     End If
 
             End Select
@@ -312,17 +311,17 @@ redoNum:
             Select Case frm.ShowDialog()
                 ' Yes and OK return without reading the selection.
                 Case Windows.Forms.DialogResult.Yes
-                    Return -2
-                Case Windows.Forms.DialogResult.OK 'OK
-                    Return 0
+                    Return eReturn.PageDown
+                Case Windows.Forms.DialogResult.OK
+                    Return eReturn.Esc
                 Case Windows.Forms.DialogResult.No
                     ' LISTTEILE returns at once and leaves Value untouched; otherwise Value becomes
                     ' the first selected row, as its index for LIST or its text, and the result stays
-                    ' 0 when nothing is selected.
+                    ' Esc when nothing is selected.
                     If _ValueFormat = "LISTTEILE" Then
-                        Return 1
+                        Return eReturn.Enter
                     Else
-                        GetList = 0
+                        GetList = eReturn.Esc
                         Cursor.Current = Cursors.WaitCursor
                         Cursor.Show()
                         For Inx As Integer = 0 To frm.ListView1.Items.Count - 1
@@ -332,20 +331,20 @@ redoNum:
                                 Else
                                     _Value = frm.ListView1.Items(Inx).Text
                                 End If
-                                GetList = 1
+                                GetList = eReturn.Enter
                                 Exit For
                             End If
                         Next Inx
                         Cursor.Current = Cursors.Default
                         Cursor.Show()
                     End If
-                ' Going back also stores the selected row in Value; the result is -1 only when a row
-                ' is selected, otherwise 0.
+                ' Going back also stores the selected row in Value; the result is PageUp only when a
+                ' row is selected, otherwise Esc.
                 Case Windows.Forms.DialogResult.Cancel
                     If _ValueFormat = "LISTTEILE" Then
-                        Return -1
+                        Return eReturn.PageUp
                     Else
-                        GetList = 0
+                        GetList = eReturn.Esc
                         Cursor.Current = Cursors.WaitCursor
                         Cursor.Show()
                         For Inx As Integer = 0 To frm.ListView1.Items.Count - 1
@@ -355,7 +354,7 @@ redoNum:
                                 Else
                                     _Value = frm.ListView1.Items(Inx).Text
                                 End If
-                                GetList = -1
+                                GetList = eReturn.PageUp
                                 Exit For
                             End If
                         Next Inx

@@ -4,11 +4,11 @@
 Public Class FormBol
 
 
-    Private Sub btnZuruck_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnZuruck.Click
+    Private Sub btnZuruck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnZuruck.Click
         Me.Close()
     End Sub
 
-    Private Sub btnWeiter_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWeiter.Click
+    Private Sub btnWeiter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWeiter.Click
         Me.Close()
     End Sub
 End Class

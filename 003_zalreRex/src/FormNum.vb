@@ -16,10 +16,10 @@ Public Class FormNum
     '*    Formatstring enthalten sein kann, muß die Anzeige     *
     '*    eines Bindestriches im Textfeld unterdrückt werden    *
     '*  - sobald ein Komma/Punkt im Formatstring enthalten      *
-    '*    sein kann, muß die Anzeige des fetzt richtigen        *
+    '*    sein kann, muß die Anzeige des jetzt richtigen        *
     '*    Unterteilungszeichens im Textfeld unterdrückt werden  *
     '*  - der Formatstring "KOORDINATE" wird als spezieller     *
-    '*    Sderfall behandelt, da nicht die Eingabe mit Zahlen-  *
+    '*    Sonderfall behandelt, da nicht die Eingabe mit Zahlen-*
     '*    tastatur, sondern die Übernahme aus einer Datei im    *
     '*    Programmverzeichnis erfolgen soll                     *
     '************************************************************
@@ -47,7 +47,7 @@ Public Class FormNum
             ' closing the dialog. In other formats it keeps Yes from the designer and closes the
             ' dialog with Yes.
             If strFormat = "KOORDINATE" Then
-                'Buttons onlu of KoordinatenInputf
+                'Buttons only for coordinate input
                 btnList.DialogResult = Windows.Forms.DialogResult.None
                 Button12.Text = "."
                 ' Only whether the finder exists matters here. The path written back to the ByRef
@@ -63,12 +63,12 @@ Public Class FormNum
                 'ButtonS for Space
                 ButtonS.Visible = True
                 ButtonSPACE.Visible = True
-                'Rerarange Clear Button
+                'Rearrange Clear Button
                 Button42.Text = "<"
                 Button42.Left = 135
                 Button42.Width = 20
             Else
-                'Rerarange Buttons
+                'Rearrange Buttons
                 If InStr(strFormat, "-") = 0 Then
                     Button11.Text = ""
                     Button11.Enabled = False
@@ -78,7 +78,7 @@ Public Class FormNum
                     Button12.Enabled = False
                 Else
                     'Buttonname (decimal separator) depending on regional settings
-                    Button12.Text = Mid((Format(0, "0.0")), 2, 1)
+                    Button12.Text = Mid(Format(0, "0.0"), 2, 1)
                 End If
                 Button13.Visible = False
                 Button13.Width = 70
@@ -167,7 +167,7 @@ Public Class FormNum
             ' Formatting 0 with "0.0" gives "0,0" or "0.0" depending on regional settings, so the
             ' second character is the current separator. Both separator keys are mapped to it
             ' below.
-            strDecimalSep = Mid((Format(0, "0.0")), 2, 1)
+            strDecimalSep = Mid(Format(0, "0.0"), 2, 1)
             If strKey = "." And strDecimalSep = "," Then strKey = ","
             If strKey = "," And strDecimalSep = "." Then strKey = "."
             ' A minus is kept only if the format starts with "-", the cursor is at 0 and the text
@@ -313,7 +313,7 @@ Public Class FormNum
                     strBuffer As String, strLine As String, strValues() As String, intI As Integer, _
                     intCurrent As Integer
                 strBuffer = ""
-                strLine = strBuffer
+                strLine = ""
                 ' Reads to the end and keeps only the last line. An empty file leaves strLine
                 ' empty.
                 While strBuffer IsNot Nothing
