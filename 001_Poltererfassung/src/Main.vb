@@ -23,13 +23,13 @@ Public Class Main
     Private frm As New zalreRex.Form("Poltererfassung")
 
 #Region "Button Neu"
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
+    Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         If Not myDataSet.Tables.Contains("OUT") Then Exit Sub
         PolterRow(-1)
     End Sub
     Private Sub PolterRow(ByVal intRow As Integer)
         Dim i As Integer, bolNew As Boolean, dr As DataRow
-        Dim ExplorerDS As New DataSet
+        Dim LookupDS As New DataSet
         bolNew = False
         If intRow = -1 Then
             bolNew = True
@@ -39,9 +39,9 @@ Public Class Main
             ' DEFAULTVALUE rows that have a FIRMA are skipped.
             If myDataSet.Tables("OUT").Rows.Count = 0 Then
                 If File.Exists(XML_Path & "FIRMA.xml") Then
-                    ExplorerDS.ReadXml(XML_Path & "FIRMA.xml", XmlReadMode.ReadSchema)
-                    If ExplorerDS.Tables(0).Rows.Count = 1 Then
-                        dr("FIRMA") = ExplorerDS.Tables(0).Rows(0)(0).ToString
+                    LookupDS.ReadXml(XML_Path & "FIRMA.xml", XmlReadMode.ReadSchema)
+                    If LookupDS.Tables(0).Rows.Count = 1 Then
+                        dr("FIRMA") = LookupDS.Tables(0).Rows(0)(0).ToString
                     End If
                 End If
                 If myDataSet.Tables.Contains("DEFAULTVALUE") Then
@@ -142,10 +142,10 @@ Public Class Main
                         ColName = myDataSet.Tables("OUT").Columns(l).ColumnName
                         If ColName = "HOLZSORTE" Or ColName = "ADR_WALD" Or ColName = "ADR_EINSCH" Or ColName = "ADR_RUCK" Or ColName = "ADR_VORTRANS" Or ColName = "ADR_TRANS" Or ColName = "ADR_SA" Or ColName = "VERTR_WALD" Or ColName = "VERTR_EINSCH" Or ColName = "VERTR_RUCK" Or ColName = "VERTR_VORTRANS" Or ColName = "VERTR_TRANS" Or ColName = "VERTR_SA" Then
                             If File.Exists(XML_Path & dr(0).ToString & myDataSet.Tables("OUT").Columns(l).ColumnName & ".xml") Then
-                                ExplorerDS = New DataSet
-                                ExplorerDS.ReadXml(XML_Path & dr(0).ToString & myDataSet.Tables("OUT").Columns(l).ColumnName & ".xml", XmlReadMode.ReadSchema)
-                                If ExplorerDS.Tables(0).Rows.Count = 1 Then
-                                    dr(l) = ExplorerDS.Tables(0).Rows(0)(0).ToString
+                                LookupDS = New DataSet
+                                LookupDS.ReadXml(XML_Path & dr(0).ToString & myDataSet.Tables("OUT").Columns(l).ColumnName & ".xml", XmlReadMode.ReadSchema)
+                                If LookupDS.Tables(0).Rows.Count = 1 Then
+                                    dr(l) = LookupDS.Tables(0).Rows(0)(0).ToString
                                 End If
                             End If
                         End If
@@ -177,10 +177,10 @@ Public Class Main
                 If k = .Columns.Count Or c = zalreRex.eReturn.Tab Then
                     Dim RetVal As Integer
                     RetVal = ListTeile(dr)
-                    ' A return of -1 sends entry back to the field it came from, which is the last
-                    ' column when entry came from the end. Any other return stores the row, and -2
+                    ' PageUp sends entry back to the field it came from, which is the last column
+                    ' when entry came from the end. Any other return stores the row, and PageDown
                     ' also splits it into grade classes.
-                    If RetVal = -1 Then
+                    If RetVal = zalreRex.eReturn.PageUp Then
                         k -= 1
                     Else
                         If intRow = -1 Then
@@ -189,7 +189,7 @@ Public Class Main
                             ' row after adding the split rows.
                             dr = myDataSet.Tables("OUT").Rows(myDataSet.Tables("OUT").Rows.Count - 1)
                         End If
-                        If RetVal = -2 Then Teile(dr)
+                        If RetVal = zalreRex.eReturn.PageDown Then Teile(dr)
                         SaveMyDataSet()
                         Exit Do
                     End If
@@ -206,18 +206,18 @@ Public Class Main
         Dim StkGesamt As Integer = IIf(IsNumeric(dr("STUCK").ToString), dr("STUCK").ToString, 0)
         Dim KubGesamt As Double = IIf(IsNumeric(dr("KUBATUR").ToString), dr("KUBATUR").ToString, 0)
 
-        Dim cntSum As Integer = 0, cntProz As Double = 0, i As Integer, drTeil As DataRow
-        Dim ExplorerDS As New DataSet
+        Dim cntSum As Integer = 0, cntKub As Double = 0, i As Integer, drTeil As DataRow
+        Dim LookupDS As New DataSet
 
         If File.Exists(XML_Path & "GKL.xml") Then
-            ExplorerDS.ReadXml(XML_Path & "GKL.xml", XmlReadMode.ReadSchema)
+            LookupDS.ReadXml(XML_Path & "GKL.xml", XmlReadMode.ReadSchema)
         ElseIf File.Exists(XML_Path & dr(0).ToString & "GKL.xml") Then
-            ExplorerDS.ReadXml(XML_Path & dr(0).ToString & "GKL.xml", XmlReadMode.ReadSchema)
+            LookupDS.ReadXml(XML_Path & dr(0).ToString & "GKL.xml", XmlReadMode.ReadSchema)
         Else
             ' Without a GKL file the row stays unsplit, and the caller still saves it.
             Exit Sub
         End If
-        Dim dt As DataTable = ExplorerDS.Tables(0)
+        Dim dt As DataTable = LookupDS.Tables(0)
         ' Index 0 holds the mode: "1" means piece counts, anything else means percentages. Indexes
         ' 1 to Rows.Count hold the value for each grade class in GKL order.
         Dim strVal(dt.Rows.Count) As String
@@ -226,19 +226,19 @@ Public Class Main
 
         Dim intTo As Integer
         Do
-            Dim _teile As Integer
+            Dim RetVal As Integer
             If intStk = 0 Then
                 ' With no piece total the mode prompt is skipped, and strVal(0) stays empty, which
                 ' means percent mode. So piece mode, which divides by StkGesamt, never runs with a
                 ' zero total.
                 If StkGesamt = 0 Then
-                    _teile = zalreRex.eReturn.Enter
+                    RetVal = zalreRex.eReturn.Enter
                 Else
                     frm.Caption = dr.Table.Columns("GKL").Caption & vbTab & "%" & vbTab & "Stk"
                     frm.ValueFormat = "BOOLEAN"
                     frm.Value = strVal(intStk)
-                    _teile = frm.Run
-                    If _teile = zalreRex.eReturn.Enter Then strVal(0) = frm.Value
+                    RetVal = frm.Run
+                    If RetVal = zalreRex.eReturn.Enter Then strVal(0) = frm.Value
                 End If
             Else
                 cntSum = 0
@@ -248,20 +248,20 @@ Public Class Main
                 ' Once the entered values reach the total, the remaining classes pass with an
                 ' empty value. This clears anything entered there before.
                 If IIf(strVal(0) = "1", StkGesamt - cntSum, 100 - cntSum) = 0 Then
-                    _teile = zalreRex.eReturn.Enter
+                    RetVal = zalreRex.eReturn.Enter
                     frm.Value = ""
                 Else
                     frm.Caption = dt.Rows(intStk - 1)(0).ToString & "   (" & IIf(strVal(0) = "1", StkGesamt - cntSum & "/" & StkGesamt & " Stk", 100 - cntSum & "%") & ")"
                     frm.ValueFormat = "#########0"
                     frm.Value = strVal(intStk)
-                    _teile = frm.Run
+                    RetVal = frm.Run
                 End If
-                If _teile = zalreRex.eReturn.Enter Then
+                If RetVal = zalreRex.eReturn.Enter Then
                     strVal(intStk) = frm.Value
                     cntSum += CInt(IIf(IsNumeric(strVal(intStk)), strVal(intStk), 0))
                 End If
             End If
-            Select Case _teile
+            Select Case RetVal
                 Case zalreRex.eReturn.PageUp
                     If intStk = 0 Then
                         Exit Sub
@@ -305,7 +305,7 @@ Berechnung:
         ' and 7.00. Example in piece mode with 10 pieces, 5.00 and counts 3/7: the first class
         ' gets 3 and 1.50, the last gets 7 and 3.50.
         cntSum = StkGesamt
-        cntProz = KubGesamt
+        cntKub = KubGesamt
         For intStk = 1 To intTo
             If strVal(intStk) <> "" Then
                 drTeil = dr.Table.NewRow
@@ -327,14 +327,14 @@ Berechnung:
                             End If
                         Case "KUBATUR"
                             If intStk = intTo Then
-                                drTeil(i) = cntProz
+                                drTeil(i) = cntKub
                             Else
                                 If strVal(0) = "1" Then
                                     drTeil(i) = Format(KubGesamt * CInt(strVal(intStk)) / StkGesamt, "0.00")
-                                    cntProz = cntProz - Format(KubGesamt * CInt(strVal(intStk)) / StkGesamt, "0.00")
+                                    cntKub = cntKub - Format(KubGesamt * CInt(strVal(intStk)) / StkGesamt, "0.00")
                                 Else
                                     drTeil(i) = Format(KubGesamt * CInt(strVal(intStk)) / 100, "0.00")
-                                    cntProz = cntProz - Format(KubGesamt * CInt(strVal(intStk)) / 100, "0.00")
+                                    cntKub = cntKub - Format(KubGesamt * CInt(strVal(intStk)) / 100, "0.00")
                                 End If
                             End If
                         ' All other columns are copied unchanged from the original row.
@@ -440,7 +440,7 @@ Berechnung:
                 Cursor.Current = Cursors.Default
                 Cursor.Show()
                 lblStatus.Text = ""
-                MsgBox("Übertragungsfehler: " & Err.Message.ToString)
+                MsgBox("Übertragungsfehler: " & Err.Message)
             End Try
         Else
             MsgBox("Username oder Password nicht eingestellt")
@@ -463,17 +463,17 @@ Berechnung:
     ''' ERRORS table counts as success.
     ''' </summary>
     Private Function CheckWebServiceError(ByVal ds As DataSet) As Boolean
-        Dim Err As Boolean = False
+        Dim bolErr As Boolean = False
         If ds.Tables.Contains("ERRORS") Then
             For Each dr As DataRow In ds.Tables("ERRORS").Rows
                 If dr("ID").ToString <> "0" Then
                     MsgBox("Fehler: Nr.: " & dr("ID").ToString & ": " & dr("LONG").ToString)
-                    Err = True
+                    bolErr = True
                     Exit For
                 End If
             Next
         End If
-        Return Err
+        Return bolErr
     End Function
     ''' <summary>
     ''' All data buttons depend on OUT existing, and OUT comes only from the saved file or a table
@@ -529,7 +529,6 @@ Berechnung:
                 .Rows.Add(.NewRow)
             End If
             If .Rows(0)("SERVICE").ToString = "" Then
-                .Rows(0)("SERVICE") = "http://192.168.0.19/MidetorNetService/MidetorNetService.asmx"
                 .Rows(0)("SERVICE") = "http://203.0.113.10/wfpnetservice/wfpnetservice.asmx"
             End If
         End With
@@ -543,7 +542,7 @@ Berechnung:
         myDataSet.WriteXml(XML_Path & "Poltererfassung.xml", XmlWriteMode.WriteSchema)
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSettings.Click
+    Private Sub btnSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSettings.Click
         With myDataSet.Tables("EINSTELLUNGEN").Rows(0)
             Einstellungen.txtBenutzer.Text = .Item("BENUTZERNAME").ToString
             Einstellungen.txtPasswort.Text = .Item("PASSWORT").ToString
@@ -570,12 +569,12 @@ Berechnung:
         End Select
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         myDataSet.Dispose()
         Close()
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
+    Private Sub btnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
         CallWebService("UPLOAD")
     End Sub
 
@@ -586,28 +585,28 @@ Berechnung:
         If Not myDataSet.Tables.Contains("OUT") Then Exit Sub
         ' Holds the selected list index as text. It is fed back so the list reopens on the same
         ' row.
-        Dim intCurr As String = "0"
+        Dim strCurr As String = "0"
         Do
             frm.Caption = btnUpdate.Text
             frm.ValueFormat = "LIST"
             frm.HelpTable = myDataSet.Tables("OUT")
             frm.CaptionBack = "Detail"
-            frm.Value = intCurr
+            frm.Value = strCurr
             Dim RetVal As Integer = frm.Run
-            intCurr = frm.Value
+            strCurr = frm.Value
             Select Case RetVal
                 Case zalreRex.eReturn.Enter
-                    If IsNumeric(intCurr) Then PolterRow(intCurr)
+                    If IsNumeric(strCurr) Then PolterRow(strCurr)
                 Case zalreRex.eReturn.PageUp
-                    If IsNumeric(intCurr) Then
-                        If ListTeile(myDataSet.Tables("OUT").Rows(intCurr)) = -2 Then
-                            Teile(myDataSet.Tables("OUT").Rows(intCurr))
+                    If IsNumeric(strCurr) Then
+                        If ListTeile(myDataSet.Tables("OUT").Rows(strCurr)) = zalreRex.eReturn.PageDown Then
+                            Teile(myDataSet.Tables("OUT").Rows(strCurr))
                             SaveMyDataSet()
                         End If
                     End If
                 Case zalreRex.eReturn.Esc : Exit Do
             End Select
-            frm.Value = intCurr
+            frm.Value = strCurr
         Loop
     End Sub
     Private Function ListTeile(ByRef dr As DataRow) As Integer
@@ -671,7 +670,6 @@ Berechnung:
         Dim dtResult As New DataTable
         dtResult.TableName = "DETAIL"
         Dim dc As New DataColumn
-        dc = New DataColumn
         dc.ColumnName = "FIELD"
         dc.Caption = "Field"
         dc.DataType = GetType(String)
@@ -717,9 +715,9 @@ Berechnung:
         ' the code is not found; the leading space separates it from the value.
         If strFile = "" Or Kurz = "" Then Return strBack
         strBack = " ???"
-        Dim ExplorerDS As New DataSet, i As Integer
-        ExplorerDS.ReadXml(strFile, XmlReadMode.ReadSchema)
-        With ExplorerDS.Tables(0)
+        Dim LookupDS As New DataSet, i As Integer
+        LookupDS.ReadXml(strFile, XmlReadMode.ReadSchema)
+        With LookupDS.Tables(0)
             If .Columns.Count > 1 Then
                 For i = 0 To .Rows.Count - 1
                     If UCase(.Rows(i)(0).ToString) = UCase(Kurz) Then
@@ -731,7 +729,7 @@ Berechnung:
                 strBack = ""
             End If
         End With
-        ExplorerDS.Dispose()
+        LookupDS.Dispose()
         Return strBack
     End Function
 
